@@ -29,9 +29,9 @@ Public Class MedlexoUpdater
         ' Must follow the probe to restore the local name.
         Call TryRename("ffmpeg.medlexo", "ffmpeg.exe")
 
-        If File.Exists("ytdl\ytdl.exe") Then
+        If File.Exists(Path.Combine("ytdl", "ytdl.exe")) Then
             If MsgBox("Ytdl.exe existed, do you want to delete the old one?" & vbCrLf & "已有 ytdl.exe, 你想删掉旧的吗?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                File.Delete("ytdl\ytdl.exe")
+                File.Delete(Path.Combine("ytdl", "ytdl.exe"))
             Else
                 Call MarkDone(ytdlButton)
             End If
@@ -54,7 +54,7 @@ Public Class MedlexoUpdater
 
     Private Sub ffmpegButton_Click(sender As Object, e As EventArgs) Handles ffmpegButton.Click
         If FolderBrowserDialog.ShowDialog = DialogResult.OK Then
-            If File.Exists(FolderBrowserDialog.SelectedPath & "\ffmpeg.exe") Then
+            If File.Exists(Path.Combine(FolderBrowserDialog.SelectedPath, "ffmpeg.exe")) Then
                 Directory.CreateDirectory("bin")
                 ' Copies the whole chosen folder into bin, overwriting files.
                 FileIO.FileSystem.CopyDirectory(FolderBrowserDialog.SelectedPath, "bin", True)
@@ -68,7 +68,7 @@ Public Class MedlexoUpdater
     Private Sub ytdlButton_Click(sender As Object, e As EventArgs) Handles ytdlButton.Click
         If OpenFileDialog.ShowDialog = DialogResult.OK Then
             Directory.CreateDirectory("ytdl")
-            File.Copy(OpenFileDialog.FileName, "ytdl\ytdl.exe", True)
+            File.Copy(OpenFileDialog.FileName, Path.Combine("ytdl", "ytdl.exe"), True)
             Call MarkDone(ytdlButton)
         End If
     End Sub

@@ -86,4 +86,35 @@ Public Class UpdaterTests
         Assert.Equal({Path.GetFullPath(Main64)}, File.ReadAllLines(pins))
         Assert.False(File.Exists("aaaa.exe"))
     End Sub
+
+    <Theory, InlineData(True), InlineData(False)>
+    Sub ChosenFfmpegFolderIsCopiedIntoBin(holdsFfmpeg As Boolean)
+        Dim chosen As String = Path.Combine(folder, "chosen")
+        Dim updater = Open(Main64, Path.Combine(chosen, "presets", "libx264.ffpreset"))
+        If holdsFfmpeg Then File.WriteAllText(Path.Combine(chosen, "ffmpeg.exe"), "")
+        updater.FolderBrowserDialog.SelectedPath = chosen
+        updater.ffmpegButton.PerformClick()
+        Assert.Equal(holdsFfmpeg, File.Exists(Path.Combine("bin", "ffmpeg.exe")) AndAlso File.Exists(Path.Combine("bin", "presets", "libx264.ffpreset")))
+        Assert.Equal(holdsFfmpeg, updater.ffmpegButton.Text = "Ok" AndAlso Not updater.ffmpegButton.Enabled)
+        Assert.Equal(If(holdsFfmpeg, 1, 2), dialogs.Count) ' the folder, then "not found"
+    End Sub
+
+    <Fact>
+    Sub ChosenYoutubeDlIsCopiedToYtdl()
+        Dim updater = Open(Main64, "youtube-dl.exe")
+        updater.OpenFileDialog.FileName = Path.GetFullPath("youtube-dl.exe")
+        answer = "Open"
+        updater.ytdlButton.PerformClick()
+        Assert.Equal("youtube-dl.exe", File.ReadAllText(Path.Combine("ytdl", "ytdl.exe")))
+        Assert.Equal("Ok", updater.ytdlButton.Text)
+    End Sub
+
+    <Theory, InlineData("No"), InlineData("Yes")>
+    Sub OldYoutubeDlIsKeptOrDeletedAsAnswered(reply As String)
+        answer = reply
+        Dim updater = Open(Main64, Path.Combine("ytdl", "ytdl.exe"))
+        Assert.Single(dialogs)
+        Assert.Equal(reply = "No", File.Exists(Path.Combine("ytdl", "ytdl.exe")))
+        Assert.Equal(reply = "Yes", updater.ytdlButton.Enabled)
+    End Sub
 End Class
