@@ -6,7 +6,7 @@ Public Class UpdaterTests
     Private Const Main64 As String = "Medlexo Ultimate 64bit.exe"
     Private ReadOnly folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
     Private ReadOnly searchPath As String = Environment.GetEnvironmentVariable("PATH")
-    Private ReadOnly dialogs As New List(Of String)
+    Private dialogs As Integer
     Private answer As String = "OK"
     Private WithEvents answerer As New Timer With {.Interval = 100, .Enabled = True}
 
@@ -28,7 +28,7 @@ Public Class UpdaterTests
         For Each dialog As Form In Application.OpenForms
             Dim pressed As Button = dialog.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = answer)
             If pressed IsNot Nothing AndAlso Not TypeOf dialog Is MedlexoUpdater Then
-                dialogs.Add(dialog.Text)
+                dialogs += 1
                 pressed.PerformClick()
                 Exit Sub
             End If
@@ -58,13 +58,13 @@ Public Class UpdaterTests
         Dim updater = Open(mainExe)
         Assert.True(updater.Visible)
         Assert.True(updater.ffmpegButton.Enabled AndAlso updater.ytdlButton.Enabled AndAlso updater.Button1.Enabled)
-        Assert.Empty(dialogs)
+        Assert.Equal(0, dialogs)
     End Sub
 
     <Fact>
     Sub WithoutTheMainExeTellsWhereToPutItAndExits()
         Dim updater = Open()
-        Assert.Single(dialogs)
+        Assert.Equal(1, dialogs)
         Assert.True(updater.IsDisposed)
     End Sub
 
@@ -96,7 +96,7 @@ Public Class UpdaterTests
         updater.ffmpegButton.PerformClick()
         Assert.Equal(holdsFfmpeg, File.Exists(Path.Combine("bin", "ffmpeg.exe")) AndAlso File.Exists(Path.Combine("bin", "presets", "libx264.ffpreset")))
         Assert.Equal(holdsFfmpeg, updater.ffmpegButton.Text = "Ok" AndAlso Not updater.ffmpegButton.Enabled)
-        Assert.Equal(If(holdsFfmpeg, 1, 2), dialogs.Count) ' the folder, then "not found"
+        Assert.Equal(If(holdsFfmpeg, 1, 2), dialogs) ' the folder, then "not found"
     End Sub
 
     <Fact>
@@ -113,7 +113,7 @@ Public Class UpdaterTests
     Sub OldYoutubeDlIsKeptOrDeletedAsAnswered(reply As String)
         answer = reply
         Dim updater = Open(Main64, Path.Combine("ytdl", "ytdl.exe"))
-        Assert.Single(dialogs)
+        Assert.Equal(1, dialogs)
         Assert.Equal(reply = "No", File.Exists(Path.Combine("ytdl", "ytdl.exe")))
         Assert.Equal(reply = "Yes", updater.ytdlButton.Enabled)
     End Sub
