@@ -14,6 +14,7 @@ Public Class MedlexoUpdater
         Else
             MsgBox("Put me to Medlexo directory" & vbCrLf & "把我放入 魔力玄(Medlexo) 目录")
             Application.Exit()
+            Exit Sub
         End If
 
         ' Hide the local ffmpeg.exe so the probe below can only start a copy found elsewhere; a
@@ -23,7 +24,9 @@ Public Class MedlexoUpdater
         Try
             ' Any successful start marks ffmpeg done; if it cannot start, the Win32Exception is
             ' swallowed and the button stays active.
-            If Process.Start(Proc).StandardOutput.ReadToEnd IsNot Nothing Then Call MarkDone(ffmpegButton)
+            Using probe As Process = Process.Start(Proc)
+                If probe.StandardOutput.ReadToEnd IsNot Nothing Then Call MarkDone(ffmpegButton)
+            End Using
         Catch ex As System.ComponentModel.Win32Exception
         End Try
         ' Must follow the probe to restore the local name.
@@ -61,8 +64,8 @@ Public Class MedlexoUpdater
                 Call MarkDone(ffmpegButton)
                 Exit Sub
             End If
+            MsgBox("FFmpeg.exe is not found" & vbCrLf & "没找到 FFmpeg.exe")
         End If
-        MsgBox("FFmpeg.exe is not found" & vbCrLf & "没找到 FFmpeg.exe")
     End Sub
 
     Private Sub ytdlButton_Click(sender As Object, e As EventArgs) Handles ytdlButton.Click
@@ -76,10 +79,14 @@ Public Class MedlexoUpdater
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         File.WriteAllBytes("aaaa.exe", My.Resources.a)
         Dim runit As ProcessStartInfo = New ProcessStartInfo With {.FileName = "aaaa.exe", .Arguments = exeArgument}
-        Dim proc As Process = Process.Start(runit)
-        ' Wait for the helper to exit so its file is not in use when deleted.
-        proc.WaitForExit()
-        File.Delete("aaaa.exe")
+        Try
+            Using proc As Process = Process.Start(runit)
+                ' Wait for the helper to exit so its file is not in use when deleted.
+                proc.WaitForExit()
+            End Using
+        Finally
+            File.Delete("aaaa.exe")
+        End Try
 
     End Sub
 
