@@ -4,7 +4,7 @@ Public Class MedlexoUpdater
 
     Private exeArgument As String
 
-    Private Sub Whatever(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub MedlexoUpdater_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' Paths are relative to the working folder; 64bit wins, and the name is quoted because it
         ' holds spaces.
         If File.Exists("Medlexo Ultimate 64bit.exe") Then
