@@ -36,7 +36,7 @@ Partial Class MedlexoUpdater
         Me.Label1.AutoSize = True
         Me.Label1.Location = New System.Drawing.Point(48, 47)
         Me.Label1.Margin = New System.Windows.Forms.Padding(5, 0, 5, 0)
-        Me.Label1.Name = "aaaaaaaaaaa"
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(73, 21)
         Me.Label1.Text = "FFMpeg"
         '
@@ -45,7 +45,7 @@ Partial Class MedlexoUpdater
         Me.Label2.AutoSize = True
         Me.Label2.Location = New System.Drawing.Point(48, 96)
         Me.Label2.Margin = New System.Windows.Forms.Padding(5, 0, 5, 0)
-        Me.Label2.Name = "aaaaaaaaaaaa"
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(96, 21)
         Me.Label2.Text = "Youtube-dl"
         '
