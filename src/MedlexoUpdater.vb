@@ -20,11 +20,11 @@ Public Class MedlexoUpdater
         ' Hide the local ffmpeg.exe so the probe below can only start a copy found elsewhere; a
         ' missing file is ignored.
         Call TryRename("ffmpeg.exe", "ffmpeg.medlexo")
-        Dim Proc As ProcessStartInfo = New ProcessStartInfo With {.FileName = "ffmpeg.exe", .RedirectStandardOutput = True, .Arguments = "-L", .UseShellExecute = False}
+        Dim probeInfo As ProcessStartInfo = New ProcessStartInfo With {.FileName = "ffmpeg.exe", .RedirectStandardOutput = True, .Arguments = "-L", .UseShellExecute = False}
         Try
             ' Any successful start marks ffmpeg done; if it cannot start, the Win32Exception is
             ' swallowed and the button stays active.
-            Using probe As Process = Process.Start(Proc)
+            Using probe As Process = Process.Start(probeInfo)
                 If probe.StandardOutput.ReadToEnd IsNot Nothing Then Call MarkDone(ffmpegButton)
             End Using
         Catch ex As System.ComponentModel.Win32Exception
