@@ -8,9 +8,9 @@ Public Class MedlexoUpdater
         ' Paths are relative to the working folder; 64bit wins, and the name is quoted because it
         ' holds spaces.
         If File.Exists("Medlexo Ultimate 64bit.exe") Then
-            exeArgument = Chr(34) & "Medlexo Ultimate 64bit.exe" & Chr(34)
+            exeArgument = ControlChars.Quote & "Medlexo Ultimate 64bit.exe" & ControlChars.Quote
         ElseIf File.Exists("Medlexo Ultimate 32bit.exe") Then
-            exeArgument = Chr(34) & "Medlexo Ultimate 32bit.exe" & Chr(34)
+            exeArgument = ControlChars.Quote & "Medlexo Ultimate 32bit.exe" & ControlChars.Quote
         Else
             MsgBox("Put me to Medlexo directory" & vbCrLf & "把我放入 魔力玄(Medlexo) 目录")
             Application.Exit()
